@@ -9,6 +9,12 @@ Imports System.Threading
 Public Class JobTests
     Implements IDisposable
 
+    Const MainWindow As String = "^Planned System Shutdown$"
+    Const Parameters As String = "^Planned Shutdown Parameters$"
+    ' Only the input box holds the prompt in a window of its own; the help box draws its text.
+    Const InputPrompt As String = "^Please enter a planned shutdown delay"
+    Const DaysBox As String = "^Extended Planned Shutdown Information$"
+
     ReadOnly Children As New List(Of Process)
     ReadOnly Logs As New List(Of String)
 
@@ -29,6 +35,28 @@ Public Class JobTests
         Return Children.Last()
     End Function
 
+    Shared Function Xdo(args As String) As String
+        Dim info As New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using run As Process = Process.Start(info)
+            Dim output = run.StandardOutput.ReadToEndAsync()
+            If Not run.WaitForExit(15000) Then run.Kill()
+            Return output.Result.Trim()
+        End Using
+    End Function
+
+    ' The newest visible window whose title fits, or "" when none is there.
+    Shared Function Find(title As String, Optional wait As Boolean = True) As String
+        Return Xdo("search " & If(wait, "--sync ", "") & "--onlyvisible --name """ & title & """").Split(ControlChars.Lf).Last()
+    End Function
+
+    Shared Sub Press(title As String, keys As String)
+        Dim window = Find(title)
+        Assert.NotEqual("", window)
+        Thread.Sleep(1000)
+        Xdo("windowfocus --sync " & window)
+        Xdo("key --delay 300 " & keys)
+    End Sub
+
     Shared Function Records(log As String) As String()
         Return If(File.Exists(log), File.ReadAllLines(log), New String() {})
     End Function
@@ -40,6 +68,12 @@ Public Class JobTests
         Loop
         Return Records(log)
     End Function
+
+    Shared Sub AssertEndsUnplanned(child As Process, log As String)
+        Assert.True(child.WaitForExit(10000))
+        Assert.Equal(0, child.ExitCode)
+        Assert.Empty(Records(log))
+    End Sub
 
     <Fact>
     Sub Job1_DelayOnTheCommandLineIsCountedDownThenSent()
@@ -53,6 +87,75 @@ Public Class JobTests
         Thread.Sleep(2000)
         Assert.Equal({"-s -t 00"}, Records(colon))
         Assert.Equal({"-s -t 00"}, Records(words))
+    End Sub
+
+    <Fact>
+    Sub Job2_NoDelayAsksForOne_CancelPlansNothing()
+        Dim answered = NewLog()
+        Start("", answered)
+        Find(InputPrompt)
+        Press(Parameters, "1 1 Return")
+        Assert.Equal({"-s -t 00"}, WaitRecord(answered))
+
+        Dim cancelled = NewLog()
+        Dim child = Start("00:00:00", cancelled)
+        Find(InputPrompt)
+        Press(Parameters, "Escape")
+        AssertEndsUnplanned(child, cancelled)
+    End Sub
+
+    <Fact>
+    Sub Job3_ShortDelayShowsTheHelpThenAsksAgain()
+        Dim log = NewLog()
+        Dim child = Start("5", log)
+        Find(Parameters)
+        Assert.Equal("", Find(InputPrompt, wait:=False))
+        Press(Parameters, "Return")
+        Assert.NotEqual("", Find(InputPrompt))
+        Press(Parameters, "Escape")
+        AssertEndsUnplanned(child, log)
+    End Sub
+
+    <Fact>
+    Sub Job5_ForcedShutdownTakesTheSliderDelayAndTheStartTime()
+        Dim log = NewLog()
+        Start("12", log)
+        Press(MainWindow, "Tab space Tab Right Right")
+        Dim record = WaitRecord(log).Single()
+        Assert.StartsWith("-s -t 20 -f -c ""This shutdown was initiated on: ", record)
+        Assert.EndsWith("""", record)
+        Assert.Equal("", Find(MainWindow, wait:=False))
+    End Sub
+
+    <Fact>
+    Sub Job6_EscapeCancelsTheCountdown()
+        Dim log = NewLog()
+        Dim child = Start("11", log)
+        Press(MainWindow, "Escape")
+        AssertEndsUnplanned(child, log)
+    End Sub
+
+    <Fact>
+    Sub Job7_DoubleClickOnTheDaysShowsTheRealCountAbove999Only()
+        For Each days In {1000, 999}
+            Dim child = Start(days & "d 11s", NewLog())
+            Dim window = Find(MainWindow)
+            Thread.Sleep(1000)
+            Xdo("mousemove --window " & window & " 70 115 click --repeat 2 --delay 100 1")
+            Thread.Sleep(1500)
+            Assert.Equal(days > 999, Find(DaysBox, wait:=False) <> "")
+            child.Kill()
+            child.WaitForExit()
+        Next
+    End Sub
+
+    <Fact>
+    Sub GetVarTime_FirstTokenWithTheUnitWins_MissingUnitIsZero_AnyCase()
+        Dim form As New Form1()
+        Dim tokens = {"2h", "3S", "7s"}
+        Assert.Equal(3, form.GetVarTime("s", tokens))
+        Assert.Equal(2, form.GetVarTime("H", tokens))
+        Assert.Equal(0, form.GetVarTime("d", tokens))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
