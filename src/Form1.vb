@@ -60,6 +60,8 @@ CheckTime:
         ' branch, whatever the colon count.
         exp = New Regex("\d*(?i)[d|h|m|s]")
         If exp.Match(Time_Now).Success Then Findhaz = 0
+        ' Days left by an answer that was refused must not carry over to the next one.
+        D = 0
 
         Select Case Findhaz
             Case 0 'Detect hours minutes and seconds with spaces as a delimiter.
@@ -82,7 +84,11 @@ CheckTime:
             Case 3 'Hours Minutes Seconds: HH:MM:SS
                 Command_Args_Conv = Command_Args_Values
             Case 4
-                D = Command_Args_Values(0)
+                Try
+                    D = Command_Args_Values(0)
+                Catch
+                    GoTo GetTime
+                End Try
                 Command_Args_Conv(0) = Command_Args_Values(1)
                 Command_Args_Conv(1) = Command_Args_Values(2)
                 Command_Args_Conv(2) = Command_Args_Values(3)
@@ -93,24 +99,24 @@ CheckTime:
         'From here to the next end comment is a conversion routine we need to add the extra minutes and hours if any.
         'Pull away the seconds above 59 and add it to the minutes. Same process is used for removing the hours.
         Try
-            ' The values are still strings here, so non-numeric input fails at this comparison and
+            ' The values are still strings here, so non-numeric input fails at these comparisons and
             ' goes back to the prompt. For example, "90" becomes 1 minute 30 seconds.
             While Command_Args_Values(2) > 59
                 Command_Args_Values(1) += 1
                 Command_Args_Values(2) -= 60
             End While
+            While Command_Args_Values(1) > 59
+                Command_Args_Values(0) += 1
+                Command_Args_Values(1) -= 60
+            End While
+            ' Hours past 23 roll into days. For example, "0:30:0:0" ends as 1 day 6 hours.
+            While Command_Args_Values(0) > 23
+                D += 1
+                Command_Args_Values(0) -= 24
+            End While
         Catch
             GoTo GetTime
         End Try
-        While Command_Args_Values(1) > 59
-            Command_Args_Values(0) += 1
-            Command_Args_Values(1) -= 60
-        End While
-        ' Hours past 23 roll into days. For example, "0:30:0:0" ends as 1 day 6 hours.
-        While Command_Args_Values(0) > 23
-            D += 1
-            Command_Args_Values(0) -= 24
-        End While
         If D > 999 Then Label8.Visible = True
         '-----------END CONVERSION----------
         H = Command_Args_Values(0)
@@ -204,16 +210,16 @@ CheckTime:
     End Sub
 
     ''' <summary>
-    ''' The first token holding the unit wins, so repeated units are ignored. A missing unit returns
-    ''' 0.
+    ''' The first token holding the unit wins, so repeated units are ignored. A missing unit, or a
+    ''' unit with no number before it, returns 0.
     ''' </summary>
     Function GetVarTime(ByVal code As String, ByVal VarStr() As String) As Integer
         Dim Find1 As New Regex("(\d*" & LCase(code) & ")")
         Dim token As String
         For Each token In VarStr
             If Find1.Match(LCase(token)).Success Then
-                Dim Find1Rslt As Match = Regex.Match(token, "\d*")
-                Return CType(Find1Rslt.Value, Integer)
+                Dim Find1Rslt As Match = Regex.Match(Find1.Match(LCase(token)).Value, "\d*")
+                Return Val(Find1Rslt.Value)
             End If
         Next
     End Function

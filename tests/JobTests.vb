@@ -77,16 +77,19 @@ Public Class JobTests
 
     <Fact>
     Sub Job1_DelayOnTheCommandLineIsCountedDownThenSent()
-        Dim colon = NewLog(), words = NewLog()
+        Dim colon = NewLog(), words = NewLog(), quoted = NewLog()
         Dim clock = Stopwatch.StartNew()
         Start("0:11", colon)
         Start("11 seconds", words)
+        Start("""11 seconds""", quoted)
         WaitRecord(colon)
         WaitRecord(words)
+        WaitRecord(quoted)
         Assert.True(clock.Elapsed.TotalSeconds >= 10, "sent after " & clock.Elapsed.TotalSeconds & " s")
         Thread.Sleep(2000)
         Assert.Equal({"-s -t 00"}, Records(colon))
         Assert.Equal({"-s -t 00"}, Records(words))
+        Assert.Equal({"-s -t 00"}, Records(quoted))
     End Sub
 
     <Fact>
@@ -105,7 +108,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job3_ShortDelayShowsTheHelpThenAsksAgain()
+    Sub Job3_BadDelayShowsTheHelpThenAsksAgain()
         Dim log = NewLog()
         Dim child = Start("5", log)
         Find(Parameters)
@@ -114,6 +117,21 @@ Public Class JobTests
         Assert.NotEqual("", Find(InputPrompt))
         Press(Parameters, "Escape")
         AssertEndsUnplanned(child, log)
+
+        ' A non-number in any field, or a unit with no number, brings the help box as well, and
+        ' the days of a refused answer are not kept for the next one.
+        For Each bad In {"90 s", "1:a:5", "a:1:2:3"}
+            Dim refused = Start(bad, log)
+            Assert.NotEqual("", Find(Parameters))
+            refused.Kill()
+            refused.WaitForExit()
+        Next
+        Dim answered = NewLog()
+        Start("1:0:0:x", answered)
+        Press(Parameters, "Return")
+        Find(InputPrompt)
+        Press(Parameters, "1 1 Return")
+        Assert.Equal({"-s -t 00"}, WaitRecord(answered))
     End Sub
 
     <Fact>
