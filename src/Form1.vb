@@ -9,57 +9,57 @@ Public Class Form1
     Dim cTime As Date
     Dim H, M, S, D As Integer
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Time_Now As String
+        Dim Delay_Text As String
         Dim exp As Regex
         Dim Findhaz As Integer
         Dim DefText As String = "Please enter a planned shutdown delay greater than 10 seconds as:" & StrDup(2, vbNewLine) & _
             "(D:H:M:S) or (H:M:S) or (M:S) or (S)" & StrDup(2, vbNewLine) & " OR" & StrDup(2, vbNewLine) & "(#D #H #M #S) E.G. 1d 3s <- Order is not important, multiples of same paramater are not observed."
 
-        Time_Now = Command()
+        Delay_Text = Command()
         ' An empty command line or "00:00:00" goes straight to the prompt instead of the help box.
-        If Time_Now = "00:00:00" Or Time_Now = "" Then GoTo AskTime
+        If Delay_Text = "00:00:00" Or Delay_Text = "" Then GoTo AskTime
         GoTo CheckTime
 GetTime:
         MsgBox(DefText, MsgBoxStyle.Information, "Planned Shutdown Parameters")
 AskTime:
-        Time_Now = InputBox(DefText, "Planned Shutdown Parameters", "90")
+        Delay_Text = InputBox(DefText, "Planned Shutdown Parameters", "90")
 CheckTime:
         ' An empty answer, which is what Cancel in the InputBox returns, closes the form without
         ' scheduling anything.
-        If Time_Now.Length = 0 Then
+        If Delay_Text.Length = 0 Then
             Me.Close()
             Exit Sub
         Else
-            If Time_Now = "00:00:00" Then GoTo GetTime
+            If Delay_Text = "00:00:00" Then GoTo GetTime
         End If
         'Clean up the string a bit, remove the spaces and for instance: "3 seconds" becomes 3s (prep the string for day, hour counting.
-        Time_Now = LCase(Time_Now)
+        Delay_Text = LCase(Delay_Text)
         ' Plural forms are replaced before singular ones, so "seconds" becomes "s" and not "ss".
         ' Spaced forms go first, so "3 seconds" becomes "3s" and not "3 s".
-        Time_Now = Time_Now.Replace(" seconds", "s")
-        Time_Now = Time_Now.Replace(" second", "s")
-        Time_Now = Time_Now.Replace(" minutes", "m")
-        Time_Now = Time_Now.Replace(" minute", "m")
-        Time_Now = Time_Now.Replace(" hours", "h")
-        Time_Now = Time_Now.Replace(" hour", "h")
-        Time_Now = Time_Now.Replace(" days", "d")
-        Time_Now = Time_Now.Replace(" day", "d")
-        Time_Now = Time_Now.Replace("seconds", "s")
-        Time_Now = Time_Now.Replace("second", "s")
-        Time_Now = Time_Now.Replace("minutes", "m")
-        Time_Now = Time_Now.Replace("minute", "m")
-        Time_Now = Time_Now.Replace("hours", "h")
-        Time_Now = Time_Now.Replace("hour", "h")
-        Time_Now = Time_Now.Replace("days", "d")
-        Time_Now = Time_Now.Replace("day", "d")
+        Delay_Text = Delay_Text.Replace(" seconds", "s")
+        Delay_Text = Delay_Text.Replace(" second", "s")
+        Delay_Text = Delay_Text.Replace(" minutes", "m")
+        Delay_Text = Delay_Text.Replace(" minute", "m")
+        Delay_Text = Delay_Text.Replace(" hours", "h")
+        Delay_Text = Delay_Text.Replace(" hour", "h")
+        Delay_Text = Delay_Text.Replace(" days", "d")
+        Delay_Text = Delay_Text.Replace(" day", "d")
+        Delay_Text = Delay_Text.Replace("seconds", "s")
+        Delay_Text = Delay_Text.Replace("second", "s")
+        Delay_Text = Delay_Text.Replace("minutes", "m")
+        Delay_Text = Delay_Text.Replace("minute", "m")
+        Delay_Text = Delay_Text.Replace("hours", "h")
+        Delay_Text = Delay_Text.Replace("hour", "h")
+        Delay_Text = Delay_Text.Replace("days", "d")
+        Delay_Text = Delay_Text.Replace("day", "d")
 
-        Dim Command_Args_Values() As String = Split(Time_Now, ":")
+        Dim Command_Args_Values() As String = Split(Delay_Text, ":")
         Dim Command_Args_Conv(2) As String
         Findhaz = Command_Args_Values.Length
         ' Any unit letter d, h, m or s anywhere in the text sends parsing to the space-separated
         ' branch, whatever the colon count.
         exp = New Regex("\d*(?i)[d|h|m|s]")
-        If exp.Match(Time_Now).Success Then Findhaz = 0
+        If exp.Match(Delay_Text).Success Then Findhaz = 0
         ' Days left by an answer that was refused must not carry over to the next one.
         D = 0
 
@@ -67,10 +67,10 @@ CheckTime:
             Case 0 'Detect hours minutes and seconds with spaces as a delimiter.
                 ' Text that has both a unit letter and a colon, or is a single character such as
                 ' "s", cannot be split into tokens and is asked for again.
-                If Time_Now.Contains(":") Or Time_Now.Length = 1 Then
+                If Delay_Text.Contains(":") Or Delay_Text.Length = 1 Then
                     GoTo GetTime
                 Else
-                    Command_Args_Values = Split(Time_Now, " ")
+                    Command_Args_Values = Split(Delay_Text, " ")
                     D = GetVarTime("d", Command_Args_Values)
                     Command_Args_Conv(0) = GetVarTime("h", Command_Args_Values)
                     Command_Args_Conv(1) = GetVarTime("m", Command_Args_Values)
