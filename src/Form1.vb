@@ -11,7 +11,7 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Delay_Text As String
         Dim exp As Regex
-        Dim Findhaz As Integer
+        Dim FieldCount As Integer
         Dim DefText As String = "Please enter a planned shutdown delay greater than 10 seconds as:" & StrDup(2, vbNewLine) & _
             "(D:H:M:S) or (H:M:S) or (M:S) or (S)" & StrDup(2, vbNewLine) & " OR" & StrDup(2, vbNewLine) & "(#D #H #M #S) E.G. 1d 3s <- Order is not important, multiples of same paramater are not observed."
 
@@ -55,15 +55,15 @@ CheckTime:
 
         Dim Command_Args_Values() As String = Split(Delay_Text, ":")
         Dim Command_Args_Conv(2) As String
-        Findhaz = Command_Args_Values.Length
+        FieldCount = Command_Args_Values.Length
         ' Any unit letter d, h, m or s anywhere in the text sends parsing to the space-separated
         ' branch, whatever the colon count.
         exp = New Regex("\d*(?i)[d|h|m|s]")
-        If exp.Match(Delay_Text).Success Then Findhaz = 0
+        If exp.Match(Delay_Text).Success Then FieldCount = 0
         ' Days left by an answer that was refused must not carry over to the next one.
         D = 0
 
-        Select Case Findhaz
+        Select Case FieldCount
             Case 0 'Detect hours minutes and seconds with spaces as a delimiter.
                 ' Text that has both a unit letter and a colon, or is a single character such as
                 ' "s", cannot be split into tokens and is asked for again.
